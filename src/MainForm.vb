@@ -411,7 +411,12 @@ Public Class MainForm
         End Try
     End Sub
     Private Sub Button_BugReport_FolderOpen_Click(sender As System.Object, e As System.EventArgs) Handles Button_BugReport_FolderOpen.Click
-        System.Diagnostics.Process.Start(_BugReport_CaptureDir)
+        If Environment.OSVersion.Platform = PlatformID.Unix Then
+            ' Mono's shell execute never reaches the desktop opener for a folder, so it is named here.
+            System.Diagnostics.Process.Start("xdg-open", """" & _BugReport_CaptureDir & """")
+        Else
+            System.Diagnostics.Process.Start(_BugReport_CaptureDir)
+        End If
     End Sub
     #End Region
 

@@ -224,7 +224,7 @@ Private Shared Function GetWindowRect(ByVal hWnd As Long, ByRef lpRect As RECT) 
             Else
                 Dim viewRect As Rectangle = Me.ConvertToScreenRect(New Rectangle(r.Left, r.Top, r.Right - r.Left, r.Bottom - r.Top))
                 Dim s As New Point(viewRect.X, viewRect.Y)
-                If borderLabel.Location <> s Then
+                If borderLabel.Location <> s OrElse borderLabel.Size <> viewRect.Size Then
                     borderLabel.Location = New Point(viewRect.X, viewRect.Y)
                     borderLabel.Size = New Size(viewRect.Width, viewRect.Height)
                 End If
