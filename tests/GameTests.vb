@@ -67,6 +67,7 @@ Public Class GameTests
 
     <Fact>
     Public Sub WithNoGameNothingIsSentAndTheButtonsComeBack()
+        DOL.LogSender.Processe = Nothing
         Dim form As MainForm = OpenMainForm()
         form.TableLayoutPanel_CopyPaste.Enabled = True
         form.Button_CopyPaste1.PerformClick()

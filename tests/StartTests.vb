@@ -43,8 +43,9 @@ Public Class StartTests
 
         form.CheckBox_TopMost.Checked = False
         form.CheckBox_UseSuffix.Checked = False
+        form.ActiveControl = form.TextBox_Suffix
         form.TextBox_Suffix.Text = "＠リスボン"
-        CallPrivate(form, "TextBox_Suffix_Leave", form.TextBox_Suffix, EventArgs.Empty)
+        form.ActiveControl = form.CheckBox_TopMost
         form.Location = New Point(123, 145)
         form.Close()
 
