@@ -5,15 +5,7 @@ Public Class UC_ProcessSelector
 
     Public Event ProcessSelected(process As Process)
 
-    Private _processName As String = String.Empty
-    Friend Property ProcessName() As String
-        Get
-            Return _processName
-        End Get
-        Set(ByVal value As String)
-            _processName = value
-        End Set
-    End Property
+    Friend Property ProcessName As String = String.Empty
 
     Private _process As Process = Nothing
     Friend Property Process() As Process
