@@ -14,6 +14,25 @@ Public MustInherit Class TestBase
     Private _standIns As New List(Of Process)
     Private _forms As New List(Of Form)
 
+    Private Declare Function XOpenDisplay Lib "libX11.so.6" (name As IntPtr) As IntPtr
+    Private Declare Function XCloseDisplay Lib "libX11.so.6" (display As IntPtr) As Integer
+
+    ''' <summary>
+    ''' Windows Forms opens the X display once per process and, if that fails, fails every test after it;
+    ''' so the first test waits here for the display, up to 30 seconds, and says which one it lacks.
+    ''' </summary>
+    Shared Sub New()
+        Dim watch As Stopwatch = Stopwatch.StartNew()
+        Dim display As IntPtr = XOpenDisplay(IntPtr.Zero)
+        Do While display = IntPtr.Zero AndAlso watch.ElapsedMilliseconds < 30000
+            Threading.Thread.Sleep(500)
+            display = XOpenDisplay(IntPtr.Zero)
+        Loop
+        Dim name As String = Environment.GetEnvironmentVariable("DISPLAY")
+        If display = IntPtr.Zero Then Throw New InvalidOperationException(String.Format("No X display: DISPLAY={0}, XAUTHORITY={1}, lock file {2}", name, Environment.GetEnvironmentVariable("XAUTHORITY"), If(IO.File.Exists("/tmp/.X" & name?.TrimStart(":"c) & "-lock"), "present", "missing")))
+        XCloseDisplay(display)
+    End Sub
+
     Public Sub New()
         IO.File.Delete(IniPath)
     End Sub
