@@ -39,13 +39,13 @@ Public Class MainForm
 	End Structure
 
 	Private Declare Function GetWindowRect Lib "user32" _
-	(ByVal hWnd As Long, ByRef lpRect As RECT) As Integer
+	(ByVal hWnd As IntPtr, ByRef lpRect As RECT) As Integer
 
 	Private Declare Function GetClientRect Lib "user32" _
-	(ByVal hWnd As Long, ByRef lpRect As RECT) As Integer
+	(ByVal hWnd As IntPtr, ByRef lpRect As RECT) As Integer
 
 	Private Declare Function ClientToScreen Lib "user32" _
-	(ByVal hwnd As Long, ByRef lpPoint As POINTAPI) As Long
+	(ByVal hwnd As IntPtr, ByRef lpPoint As POINTAPI) As Long
 
 	#End Region
 
@@ -168,6 +168,7 @@ Public Class MainForm
 			Dim capture_baseRect As System.Drawing.Rectangle = New Rectangle(pointStart.X, pointStart.Y, pointEnd.X - pointStart.X, pointEnd.Y - pointStart.Y)
 			Dim capture_basePosition As eCaptureBasePosition
 			Dim capture_bmp As Bitmap = Nothing
+			Dim prevImage As Image = Me.PictureBox_Capture.Image
 			Dim capture_targetRect As New System.Drawing.Rectangle
 			Dim capture_leftCheck As New Drawing.Rectangle
             Dim capture_rightCheck As New Drawing.Rectangle
@@ -226,6 +227,7 @@ Public Class MainForm
                 capture_leftCheck = New Rectangle(21, 11, 138, 1)
                 capture_rightCheck = New Rectangle(21, 27, 138, 1)
                 capture_bottomCheck = New Rectangle(21, 43, 138, 1)
+                capture_bmp.Dispose()
                 capture_bmp = GetScreenCapture(capture_baseRect, capture_basePosition, capture_targetRect)
                 isCompare = False
                 isCompare = True
@@ -250,6 +252,7 @@ Public Class MainForm
                 capture_leftCheck = New Rectangle(21, 11, 138, 1)
                 capture_rightCheck = New Rectangle(21, 27, 138, 1)
                 capture_bottomCheck = New Rectangle(21, 43, 138, 1)
+                capture_bmp.Dispose()
                 capture_bmp = GetScreenCapture(capture_baseRect, capture_basePosition, capture_targetRect)
                 isCompare = True
                 isCompare = IIf(isCompare = False, False, CompareImage(capture_bmp, locationCheck1, _YousaiStatus_Compare_Left))
@@ -273,6 +276,7 @@ Public Class MainForm
                 capture_leftCheck = New Rectangle(25, 11, 100, 1)
                 capture_rightCheck = New Rectangle(25, 31, 100, 1)
                 capture_bottomCheck = New Rectangle(25, 51, 100, 1)
+                capture_bmp.Dispose()
                 capture_bmp = GetScreenCapture(capture_baseRect, capture_basePosition, capture_targetRect)
                 isCompare = True
                 isCompare = IIf(isCompare = False, False, CompareImage(capture_bmp, locationCheck1, _YousaiStatus_Compare_Left))
@@ -290,8 +294,10 @@ Public Class MainForm
 			If Not isCompare Then
                 Me.Button_BugReport_Capture.Enabled = True
 				_PrevStatus_Type = CType(-1, eCaptureType)
+				capture_bmp.Dispose()
 			Else
                 Me.Button_BugReport_Capture.Enabled = False
+				If prevImage IsNot Nothing Then prevImage.Dispose()
 			End If
 		End If
 	End Sub
@@ -400,10 +406,11 @@ Public Class MainForm
             picName = String.Format("{0}_window_{1}x{2}.png", datetime, rectWindow.Right - rectWindow.Left, rectWindow.Bottom - rectWindow.Top)
             picPath = IO.Path.Combine(_BugReport_CaptureDir, picName)
 			capture_bmp = New Bitmap(rectWindow.Right - rectWindow.Left, rectWindow.Bottom - rectWindow.Top)
-            Dim g As Graphics = Graphics.FromImage(capture_bmp)
+            Using g As Graphics = Graphics.FromImage(capture_bmp)
 			g.CopyFromScreen(New Point(rectWindow.Left, rectWindow.Top), New Point(0, 0), capture_bmp.Size, CopyPixelOperation.SourceCopy)
-			g.Dispose()
+			End Using
 			capture_bmp.Save(picPath, ImageFormat.Png)
+			capture_bmp.Dispose()
         Catch ex As Exception
             MsgBox(ex.ToString(), MsgBoxStyle.Exclamation)
         Finally
@@ -463,9 +470,9 @@ Public Class MainForm
 
 
         bmp = New Bitmap(rect.Width, rect.Height)
-		Dim g As Graphics = Graphics.FromImage(bmp)
+		Using g As Graphics = Graphics.FromImage(bmp)
 		g.CopyFromScreen(New Point(rect.Left, rect.Top), New Point(0, 0), bmp.Size, CopyPixelOperation.SourceCopy)
-		g.Dispose()
+		End Using
 		Return bmp
 	End Function
 

@@ -13,7 +13,7 @@ Public Class ProcessSelectDialog
         Dim LabelBorder As Label
     End Structure
     <DllImport("user32", SetLastError:=True)> _
-Private Shared Function GetWindowRect(ByVal hWnd As Long, ByRef lpRect As RECT) As Integer
+Private Shared Function GetWindowRect(ByVal hWnd As IntPtr, ByRef lpRect As RECT) As Integer
     End Function
 
     Private _ProcessList As New Dictionary(Of Integer, ProcessSet)
@@ -33,7 +33,13 @@ Private Shared Function GetWindowRect(ByVal hWnd As Long, ByRef lpRect As RECT) 
                 Return
             End If
             _processName = value
-            ' The list is replaced so the next tick rebuilds entries for the new name.
+            ' The old entries are disposed, which also takes them off the dialog, and the list is
+            ' replaced so the next tick rebuilds entries for the new name.
+            For Each ps As ProcessSet In Me._ProcessList.Values
+                ps.LabelBorder.Dispose()
+                ps.Button.Dispose()
+                ps.LabelInner.Font.Dispose()
+            Next
             Me._ProcessList = New Dictionary(Of Integer, ProcessSet)
             Me.Text = String.Format("プロセス選択 [{0}]", value)
             Me.Timer1.Start()
@@ -197,6 +203,9 @@ Private Shared Function GetWindowRect(ByVal hWnd As Long, ByRef lpRect As RECT) 
             If Me.FlowLayoutPanel_ProcessButton.Controls.Contains(ps.Button) Then
                 Me.FlowLayoutPanel_ProcessButton.Controls.Remove(ps.Button)
             End If
+            ps.LabelBorder.Dispose()
+            ps.Button.Dispose()
+            ps.LabelInner.Font.Dispose()
             If Me.Process IsNot Nothing _
                 AndAlso Me.Process.Id = ps.Process.Id Then
                 Me.Process = Nothing

@@ -10,14 +10,14 @@ typedef struct { int32_t X, Y; } POINTAPI;
 
 static Display *display;
 
-static Window window_of(int64_t hWnd)
+static Window window_of(intptr_t hWnd)
 {
     if (!display)
         display = XOpenDisplay(NULL);
     return hWnd == 0 ? DefaultRootWindow(display) : (Window)hWnd;
 }
 
-int GetClientRect(int64_t hWnd, RECT *lpRect)
+int GetClientRect(intptr_t hWnd, RECT *lpRect)
 {
     Window window = window_of(hWnd);
     XWindowAttributes attributes;
@@ -30,7 +30,7 @@ int GetClientRect(int64_t hWnd, RECT *lpRect)
     return 1;
 }
 
-int64_t ClientToScreen(int64_t hwnd, POINTAPI *lpPoint)
+int64_t ClientToScreen(intptr_t hwnd, POINTAPI *lpPoint)
 {
     Window window = window_of(hwnd), child;
     int x, y;
@@ -41,7 +41,7 @@ int64_t ClientToScreen(int64_t hwnd, POINTAPI *lpPoint)
     return 1;
 }
 
-int GetWindowRect(int64_t hWnd, RECT *lpRect)
+int GetWindowRect(intptr_t hWnd, RECT *lpRect)
 {
     POINTAPI origin = { 0, 0 };
     if (!GetClientRect(hWnd, lpRect) || !ClientToScreen(hWnd, &origin))
