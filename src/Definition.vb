@@ -6,6 +6,6 @@ Public Class Definition
     ''' Keep as six-digit yyyyMM text; Main compares and slices it.
     ''' </summary>
     Friend Const AppExpire As String = "201603"
-    Friend Const BugReport_CuptureDir As String = "Capture"
+    Friend Const BugReport_CaptureDir As String = "Capture"
 
 End Class

@@ -72,7 +72,7 @@ Public Class MainForm
 		TextBox_Suffix.Text = _formInfoKeeper.GetSetting("SuffixText", TextBox_Suffix.Text)
 
 
-		_BugReport_CaptureDir = IO.Path.Combine(dirName, "Capture")
+		_BugReport_CaptureDir = IO.Path.Combine(dirName, Definition.BugReport_CaptureDir)
 		If IO.Directory.Exists(_BugReport_CaptureDir) = False Then
 			IO.Directory.CreateDirectory(_BugReport_CaptureDir)
 		End If
@@ -86,7 +86,7 @@ Public Class MainForm
         ' The bar colour that marks where the damaged part of a bar begins.
         _YousaiStatus_Compare_DamageColor = _YousaiStatus_Kouchiku.GetPixel(100, 2)
 
-        Me.Text = String.Format("{0} ver{1}", "DOLようかん", "0.2.0")
+        Me.Text = String.Format("{0} ver{1}", Definition.AppTitle, Definition.AppVersion)
         ' The send buttons stay off until a status has been measured.
         Me.TableLayoutPanel_CopyPaste.Enabled = False
         Me.Button_BugReport_Capture.Enabled = True
