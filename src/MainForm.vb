@@ -116,7 +116,7 @@ Public Class MainForm
 	#End Region
 
 	#Region "テキストボックス"
-	Private Sub CheckBox_Suffix_CheckedChanged(sender As System.Object, e As System.EventArgs) Handles CheckBox_UseSuffix.CheckedChanged
+	Private Sub CheckBox_UseSuffix_CheckedChanged(sender As System.Object, e As System.EventArgs) Handles CheckBox_UseSuffix.CheckedChanged
 		Me.TextBox_Suffix.Enabled = CType(sender, CheckBox).Checked
 		If _formInfoKeeper IsNot Nothing Then
 			_formInfoKeeper.PutSetting("UseSuffix", CType(sender, CheckBox).Checked, False)
@@ -359,16 +359,16 @@ Public Class MainForm
 	''' so that last state holds until a new status resets the count.
 	''' </summary>
 	Private Sub Timer_CommandLock_Tick(sender As System.Object, e As System.EventArgs) Handles Timer_CommandLock.Tick
-		Dim lockTime As Integer = 30
-		Dim unLockTime As Integer = 60
+		Dim warningTime As Integer = 30
+		Dim lockTime As Integer = 60
 		
 		Select Case _TimerCountForLock
 		Case 0
 			Me.Label_Status.BackColor = Color.FromArgb(255, 255, 255)
 			Me.TableLayoutPanel_CopyPaste.Enabled = True
-		Case lockTime
+		Case warningTime
 			Me.Label_Status.BackColor = Color.FromArgb(192, 192, 255)
-		Case unLockTime
+		Case lockTime
 			Me.Label_Status.BackColor = Color.FromArgb(128, 128, 255)
 			Me.TableLayoutPanel_CopyPaste.Enabled = False
 		End Select
