@@ -136,8 +136,7 @@ Public Class MainForm
 	''' match is measured.
 	''' </summary>
 	Private Sub Timer_Capture_Tick(sender As System.Object, e As System.EventArgs) Handles Timer_Capture.Tick
-		Dim proc As Process = Nothing
-		proc = Me.UC_ProcessSelector1.Process
+		Dim proc As Process = Me.UC_ProcessSelector1.Process
 
 		Dim rectWindow As New RECT
 		Dim rectClient As New RECT
@@ -170,11 +169,9 @@ Public Class MainForm
 			Dim capture_bmp As Bitmap = Nothing
 			Dim prevImage As Image = Me.PictureBox_Capture.Image
 			Dim capture_targetRect As New System.Drawing.Rectangle
-			Dim capture_leftCheck As New Drawing.Rectangle
-            Dim capture_rightCheck As New Drawing.Rectangle
-			Dim capture_bottomCheck As New Drawing.Rectangle
-            Dim capture_DamageColor As New Color
-            Dim capture_DamageLineColor As New Color
+			Dim capture_attackBar As New Drawing.Rectangle
+            Dim capture_defenseBar As New Drawing.Rectangle
+			Dim capture_enduranceBar As New Drawing.Rectangle
 			
 			Dim locationCheck1 As Point
 			Dim locationCheck2 As Point
@@ -199,9 +196,9 @@ Public Class MainForm
                 ' Each bar row starts one pixel right of the left edge check and ends just before
                 ' the right one (25..124 between 24 and 125). It lies two rows below the check Y,
                 ' the same row the damage colour was taken from.
-                capture_leftCheck = New Rectangle(25, 11, 100, 1)
-                capture_rightCheck = New Rectangle(25, 31, 100, 1)
-                capture_bottomCheck = New Rectangle(25, 51, 100, 1)
+                capture_attackBar = New Rectangle(25, 11, 100, 1)
+                capture_defenseBar = New Rectangle(25, 31, 100, 1)
+                capture_enduranceBar = New Rectangle(25, 51, 100, 1)
                 capture_bmp = GetScreenCapture(capture_baseRect, capture_basePosition, capture_targetRect)
                 isCompare = True
                 ' IIf evaluates both arguments, so CompareImage still runs after a failed check,
@@ -212,7 +209,7 @@ Public Class MainForm
                 isCompare = IIf(isCompare = False, False, CompareImage(capture_bmp, locationCheck4, _YousaiStatus_Compare_Right))
                 If isCompare Then
                     Me.PictureBox_Capture.Image = capture_bmp
-                    MeasureDispStatus(eCaptureType.工作, capture_bmp, capture_leftCheck, capture_rightCheck, capture_bottomCheck)
+                    MeasureDispStatus(eCaptureType.工作, capture_bmp, capture_attackBar, capture_defenseBar, capture_enduranceBar)
                 End If
             End If
             '右下・自動修復なし
@@ -224,12 +221,11 @@ Public Class MainForm
                 locationCheck2 = New Point(159, 9)
                 locationCheck3 = New Point(20, 41)
                 locationCheck4 = New Point(159, 41)
-                capture_leftCheck = New Rectangle(21, 11, 138, 1)
-                capture_rightCheck = New Rectangle(21, 27, 138, 1)
-                capture_bottomCheck = New Rectangle(21, 43, 138, 1)
+                capture_attackBar = New Rectangle(21, 11, 138, 1)
+                capture_defenseBar = New Rectangle(21, 27, 138, 1)
+                capture_enduranceBar = New Rectangle(21, 43, 138, 1)
                 capture_bmp.Dispose()
                 capture_bmp = GetScreenCapture(capture_baseRect, capture_basePosition, capture_targetRect)
-                isCompare = False
                 isCompare = True
                 isCompare = IIf(isCompare = False, False, CompareImage(capture_bmp, locationCheck1, _YousaiStatus_Compare_Left))
                 isCompare = IIf(isCompare = False, False, CompareImage(capture_bmp, locationCheck2, _YousaiStatus_Compare_Right))
@@ -237,7 +233,7 @@ Public Class MainForm
                 isCompare = IIf(isCompare = False, False, CompareImage(capture_bmp, locationCheck4, _YousaiStatus_Compare_Right))
                 If isCompare Then
                     Me.PictureBox_Capture.Image = capture_bmp
-                    MeasureDispStatus(eCaptureType.砲撃, capture_bmp, capture_leftCheck, capture_rightCheck, capture_bottomCheck)
+                    MeasureDispStatus(eCaptureType.砲撃, capture_bmp, capture_attackBar, capture_defenseBar, capture_enduranceBar)
                 End If
             End If
             '右下・自動修復あり
@@ -249,9 +245,9 @@ Public Class MainForm
                 locationCheck2 = New Point(159, 9)
                 locationCheck3 = New Point(20, 41)
                 locationCheck4 = New Point(159, 41)
-                capture_leftCheck = New Rectangle(21, 11, 138, 1)
-                capture_rightCheck = New Rectangle(21, 27, 138, 1)
-                capture_bottomCheck = New Rectangle(21, 43, 138, 1)
+                capture_attackBar = New Rectangle(21, 11, 138, 1)
+                capture_defenseBar = New Rectangle(21, 27, 138, 1)
+                capture_enduranceBar = New Rectangle(21, 43, 138, 1)
                 capture_bmp.Dispose()
                 capture_bmp = GetScreenCapture(capture_baseRect, capture_basePosition, capture_targetRect)
                 isCompare = True
@@ -261,7 +257,7 @@ Public Class MainForm
                 isCompare = IIf(isCompare = False, False, CompareImage(capture_bmp, locationCheck4, _YousaiStatus_Compare_Right))
                 If isCompare Then
                     Me.PictureBox_Capture.Image = capture_bmp
-                    MeasureDispStatus(eCaptureType.砲撃, capture_bmp, capture_leftCheck, capture_rightCheck, capture_bottomCheck)
+                    MeasureDispStatus(eCaptureType.砲撃, capture_bmp, capture_attackBar, capture_defenseBar, capture_enduranceBar)
                 End If
             End If
             '中央・構築
@@ -273,9 +269,9 @@ Public Class MainForm
                 locationCheck2 = New Point(125, 9)
                 locationCheck3 = New Point(24, 49)
                 locationCheck4 = New Point(125, 49)
-                capture_leftCheck = New Rectangle(25, 11, 100, 1)
-                capture_rightCheck = New Rectangle(25, 31, 100, 1)
-                capture_bottomCheck = New Rectangle(25, 51, 100, 1)
+                capture_attackBar = New Rectangle(25, 11, 100, 1)
+                capture_defenseBar = New Rectangle(25, 31, 100, 1)
+                capture_enduranceBar = New Rectangle(25, 51, 100, 1)
                 capture_bmp.Dispose()
                 capture_bmp = GetScreenCapture(capture_baseRect, capture_basePosition, capture_targetRect)
                 isCompare = True
@@ -285,7 +281,7 @@ Public Class MainForm
                 isCompare = IIf(isCompare = False, False, CompareImage(capture_bmp, locationCheck4, _YousaiStatus_Compare_Right))
                 If isCompare Then
                     Me.PictureBox_Capture.Image = capture_bmp
-                    MeasureDispStatus(eCaptureType.構築, capture_bmp, capture_leftCheck, capture_rightCheck, capture_bottomCheck)
+                    MeasureDispStatus(eCaptureType.構築, capture_bmp, capture_attackBar, capture_defenseBar, capture_enduranceBar)
                 End If
             End If
 			
