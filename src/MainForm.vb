@@ -575,16 +575,16 @@ Public Class MainForm
 		
         ' Values are whole percentages, so 37 gives 74 / 200 for attack and defense, and 11100 /
         ' 30000 for durability. Each shortage is the maximum minus these.
-        Dim status_Attack_d As Integer = CInt(200 * status_Attack / 100)
-        Dim status_Defense_d As Integer = CInt(200 * status_Defense / 100)
-        Dim status_Endurance_d As Integer = CInt(30000 * status_Endurance / 100)
-        Me.Label_Attack_Amount.Text = String.Format("{0} /{1,5}", status_Attack_d, 200)
-        Me.Label_Defense_Amount.Text = String.Format("{0} /{1,5}", status_Defense_d, 200)
-        Me.Label_Endurance_Amount.Text = String.Format("{0} /{1,5}", status_Endurance_d, 30000)
+        Dim status_Attack_Amount As Integer = CInt(200 * status_Attack / 100)
+        Dim status_Defense_Amount As Integer = CInt(200 * status_Defense / 100)
+        Dim status_Endurance_Amount As Integer = CInt(30000 * status_Endurance / 100)
+        Me.Label_Attack_Amount.Text = String.Format("{0} /{1,5}", status_Attack_Amount, 200)
+        Me.Label_Defense_Amount.Text = String.Format("{0} /{1,5}", status_Defense_Amount, 200)
+        Me.Label_Endurance_Amount.Text = String.Format("{0} /{1,5}", status_Endurance_Amount, 30000)
 
-        Me.Label_Attack_Shortage.Text = CStr(200 - status_Attack_d)
-        Me.Label_Defense_Shortage.Text = CStr(200 - status_Defense_d)
-        Me.Label_Endurance_Shortage.Text = CStr(30000 - status_Endurance_d)
+        Me.Label_Attack_Shortage.Text = CStr(200 - status_Attack_Amount)
+        Me.Label_Defense_Shortage.Text = CStr(200 - status_Defense_Amount)
+        Me.Label_Endurance_Shortage.Text = CStr(30000 - status_Endurance_Amount)
 
         ' The posted text reads like "[12:34] 37/50/80".
         Me.Label_Status.Text = String.Format("[{0:HH:mm}] {1}/{2}/{3}", Date.Now, status_Attack, status_Defense, status_Endurance)
