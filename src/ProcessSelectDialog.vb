@@ -129,28 +129,28 @@ Private Shared Function GetWindowRect(ByVal hWnd As IntPtr, ByRef lpRect As RECT
 
 
             ps.Process = p
-            Dim b As New Label()
-            Dim lb As New Label()
+            Dim borderLabel As New Label()
+            Dim innerLabel As New Label()
             ' Only the inner label handles clicks, and it covers the frame's whole interior.
-            AddHandler lb.Click, AddressOf Me.Panel_Click
-            ps.LabelInner = lb
-            ps.LabelBorder = b
-            b.AutoSize = False
-            lb.AutoSize = False
-            b.Controls.Add(lb)
-            b.BackColor = Color.Black
-            lb.BackColor = Color.White
+            AddHandler innerLabel.Click, AddressOf Me.Panel_Click
+            ps.LabelInner = innerLabel
+            ps.LabelBorder = borderLabel
+            borderLabel.AutoSize = False
+            innerLabel.AutoSize = False
+            borderLabel.Controls.Add(innerLabel)
+            borderLabel.BackColor = Color.Black
+            innerLabel.BackColor = Color.White
             ' The inner label sits 2 px inside the black one and is anchored on all sides, so the
             ' black label shows as a 2 px frame at any size.
-            lb.Top = 2
-            lb.Left = 2
-            lb.Height = b.Bounds.Height - lb.Top * 2
-            lb.Width = b.Bounds.Width - lb.Left * 2
-            lb.Anchor = (AnchorStyles.Bottom Or AnchorStyles.Top Or AnchorStyles.Left Or AnchorStyles.Right)
-            lb.TextAlign = ContentAlignment.MiddleCenter
-            lb.Text = Me._maxNumber
-            lb.Font = New Font(lb.Font.FontFamily, 36, FontStyle.Bold)
-            lb.BackColor = Color.Aqua
+            innerLabel.Top = 2
+            innerLabel.Left = 2
+            innerLabel.Height = borderLabel.Bounds.Height - innerLabel.Top * 2
+            innerLabel.Width = borderLabel.Bounds.Width - innerLabel.Left * 2
+            innerLabel.Anchor = (AnchorStyles.Bottom Or AnchorStyles.Top Or AnchorStyles.Left Or AnchorStyles.Right)
+            innerLabel.TextAlign = ContentAlignment.MiddleCenter
+            innerLabel.Text = Me._maxNumber
+            innerLabel.Font = New Font(innerLabel.Font.FontFamily, 36, FontStyle.Bold)
+            innerLabel.BackColor = Color.Aqua
 
 
             Dim bt As New Button()
@@ -180,17 +180,16 @@ Private Shared Function GetWindowRect(ByVal hWnd As IntPtr, ByRef lpRect As RECT
         Dim deleteList As New List(Of ProcessSet)
 
         For Each ps As ProcessSet In Me._ProcessList.Values
-            Dim delete As Boolean = False
-            ' Here delete ends up True when the process is still running. Only entries with no
-            ' match are queued for removal.
+            Dim isRunning As Boolean = False
+            ' Only entries whose process is no longer running are queued for removal.
             For Each p As Process In processes
 
                 If p.Id = ps.Process.Id Then
-                    delete = True
+                    isRunning = True
                     Exit For
                 End If
             Next
-            If Not delete Then
+            If Not isRunning Then
                 deleteList.Add(ps)
 
             End If
@@ -219,7 +218,6 @@ Private Shared Function GetWindowRect(ByVal hWnd As IntPtr, ByRef lpRect As RECT
 
             Dim proc As Process = ps.Process
             Dim borderLabel As Label = ps.LabelBorder
-            Dim bt As Button = ps.Button
 
 
             Dim r As RECT
@@ -232,8 +230,7 @@ Private Shared Function GetWindowRect(ByVal hWnd As IntPtr, ByRef lpRect As RECT
                 End If
             Else
                 Dim viewRect As Rectangle = Me.ConvertToScreenRect(New Rectangle(r.Left, r.Top, r.Right - r.Left, r.Bottom - r.Top))
-                Dim s As New Point(viewRect.X, viewRect.Y)
-                If borderLabel.Location <> s OrElse borderLabel.Size <> viewRect.Size Then
+                If borderLabel.Location <> viewRect.Location OrElse borderLabel.Size <> viewRect.Size Then
                     borderLabel.Location = New Point(viewRect.X, viewRect.Y)
                     borderLabel.Size = New Size(viewRect.Width, viewRect.Height)
                 End If
@@ -248,35 +245,35 @@ Private Shared Function GetWindowRect(ByVal hWnd As IntPtr, ByRef lpRect As RECT
 
     Private Sub Button_Click(ByVal sender As Object, ByVal e As System.EventArgs)
 
-        ' If nothing matches, pr1 keeps its empty default. ProcessSetToActive then highlights
+        ' If nothing matches, selectedSet keeps its empty default. ProcessSetToActive then highlights
         ' nothing and resets every entry.
-        Dim pr1 As New ProcessSet
+        Dim selectedSet As New ProcessSet
 
         For Each pr As ProcessSet In _ProcessList.Values
             If pr.Button.Equals(sender) Then
-                pr1 = pr
+                selectedSet = pr
                 Exit For
             End If
         Next
 
 
-        ProcessSetToActive(pr1)
+        ProcessSetToActive(selectedSet)
 
     End Sub
     Private Sub Panel_Click(ByVal sender As Object, ByVal e As System.EventArgs)
 
-        Dim pr1 As New ProcessSet
+        Dim selectedSet As New ProcessSet
 
         For Each pr As ProcessSet In _ProcessList.Values
 
             If pr.LabelInner.Equals(sender) Then
-                pr1 = pr
+                selectedSet = pr
                 Exit For
             End If
         Next
 
 
-        ProcessSetToActive(pr1)
+        ProcessSetToActive(selectedSet)
 
     End Sub
 
