@@ -433,8 +433,6 @@ Public Class MainForm
 		Dim rect As Rectangle
 		Dim startX As Integer = 0
 		Dim startY As Integer = 0
-		Dim height As Integer = 0
-		Dim width As Integer = 0
 
 		Select Case basePosition
 		Case eCaptureBasePosition.TopLeft, eCaptureBasePosition.TopCenter, eCaptureBasePosition.TopRight
@@ -459,10 +457,8 @@ Public Class MainForm
             startX = baseRect.Right
         End Select
         startX = startX + targetRect.Left
-        height = targetRect.Height
-        width = targetRect.Width
 
-        rect = New Drawing.Rectangle(startX, startY, width, height)
+        rect = New Drawing.Rectangle(startX, startY, targetRect.Width, targetRect.Height)
 
 
         bmp = New Bitmap(rect.Width, rect.Height)
